@@ -23,13 +23,13 @@ Partial Class IDTrans
         'Button1
         '
         Me.Button1.Location = New System.Drawing.Point(16, 145)
-        Me.Button1.Size = New System.Drawing.Size(72, 20)
+        Me.Button1.Size = New System.Drawing.Size(72, 24)
         Me.Button1.Text = "Hide"
         '
         'Button2
         '
         Me.Button2.Location = New System.Drawing.Point(135, 145)
-        Me.Button2.Size = New System.Drawing.Size(72, 20)
+        Me.Button2.Size = New System.Drawing.Size(72, 24)
         Me.Button2.Text = "Exit"
         '
         'Label1
