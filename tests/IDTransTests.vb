@@ -6,6 +6,7 @@ Imports Xunit
 
 ' Each test runs IDTrans.Main on its own thread and makes calls ring with the phone stand-in's file.
 Public Class IDTransTests
+    Implements IDisposable
     Private ReadOnly Ring As String = Path.Combine(Path.GetTempPath(), "IDTransfer.ring")
     Private Form As IDTrans
     Private Main As Thread
@@ -17,6 +18,13 @@ Public Class IDTransTests
         Main.Start()
         Assert.True(Until(Function() Application.OpenForms.Count = 1))
         Form = Application.OpenForms(0)
+    End Sub
+
+    ' Ends what a failed test left ringing or open, so that the next test starts alone.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        File.Delete(Ring)
+        If Main.IsAlive Then Form.BeginInvoke(Sub() Form.Close())
+        Main.Join(5000)
     End Sub
 
     Private Function Until(ByVal condition As Func(Of Boolean)) As Boolean
@@ -36,7 +44,7 @@ Public Class IDTransTests
         File.WriteAllText(Ring, "")
         Assert.Equal(routed, Until(Function() AudioGatway.RouteAudioToHandsfree))
         File.Delete(Ring)
-        Form.Invoke(Sub() Form.Close())
+        Form.BeginInvoke(Sub() Form.Close())
         Assert.True(Main.Join(5000))
     End Sub
 
