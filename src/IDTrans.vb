@@ -54,6 +54,8 @@ Public Class IDTrans
             ' Unticking the other box fires its handler with Checked False, a no-op, so the boxes
             ' stay exclusive.
             CheckBox2.Checked = False
+        Else
+            enable = 0
         End If
     End Sub
 #End Region

@@ -64,6 +64,13 @@ Public Class IDTransTests
         RingRoutes(True)
     End Sub
 
+    <Fact> Public Sub UntickingEnableRoutesNothing()
+        Start()
+        Tick(Form.CheckBox1)
+        Form.Invoke(Sub() Form.CheckBox1.CheckState = CheckState.Unchecked)
+        RingRoutes(False)
+    End Sub
+
     <Fact> Public Sub DisableUnticksEnableRoutesOffAndARingRoutesNothing()
         Start()
         Tick(Form.CheckBox1)
