@@ -16,7 +16,7 @@ Public Class IDTrans
         InitializeComponent()
     End Sub
 
-    Friend BTaudio As AudioGatway
+    Friend BTaudio As AudioGateway
     Dim enable As Integer
     Dim disable As Integer
 
@@ -29,7 +29,7 @@ Public Class IDTrans
         If SystemState.PhoneIncomingCall = True Then x = -1 Else x = 0
         If enable = 1 Then
             Do Until x = 0
-                AudioGatway.RouteAudioToHandsfree = True
+                AudioGateway.RouteAudioToHandsfree = True
                 If SystemState.PhoneIncomingCall = True Then x = -1 Else x = 0
             Loop
         End If
@@ -63,7 +63,7 @@ Public Class IDTrans
     Private Sub CheckBox2_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckStateChanged
         If CheckBox2.Checked Then
             CheckBox1.Checked = False
-            AudioGatway.RouteAudioToHandsfree = False
+            AudioGateway.RouteAudioToHandsfree = False
             enable = 0
         End If
     End Sub

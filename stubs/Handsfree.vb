@@ -2,7 +2,7 @@
 ' it keeps the routing and writes each change of it to standard output.
 Namespace Global.InTheHand.Net.Handsfree
 
-    Public Class AudioGatway
+    Public Class AudioGateway
         Private Shared Routed As Boolean
 
         Public Shared Property RouteAudioToHandsfree() As Boolean

@@ -13,7 +13,7 @@ Public Class IDTransTests
 
     Private Sub Start()
         File.Delete(Ring)
-        AudioGatway.RouteAudioToHandsfree = False
+        AudioGateway.RouteAudioToHandsfree = False
         Main = New Thread(AddressOf IDTrans.Main) With {.IsBackground = True}
         Main.Start()
         Assert.True(Until(Function() Application.OpenForms.Count = 1))
@@ -42,7 +42,7 @@ Public Class IDTransTests
     ' A ring routes audio to the headset, or not; once it stops, the window answers again and closes.
     Private Sub RingRoutes(ByVal routed As Boolean)
         File.WriteAllText(Ring, "")
-        Assert.Equal(routed, Until(Function() AudioGatway.RouteAudioToHandsfree))
+        Assert.Equal(routed, Until(Function() AudioGateway.RouteAudioToHandsfree))
         File.Delete(Ring)
         Form.BeginInvoke(Sub() Form.Close())
         Assert.True(Main.Join(5000))
@@ -74,10 +74,10 @@ Public Class IDTransTests
     <Fact> Public Sub DisableUnticksEnableRoutesOffAndARingRoutesNothing()
         Start()
         Tick(Form.CheckBox1)
-        AudioGatway.RouteAudioToHandsfree = True
+        AudioGateway.RouteAudioToHandsfree = True
         Tick(Form.CheckBox2)
         Assert.False(Form.CheckBox1.Checked)
-        Assert.False(AudioGatway.RouteAudioToHandsfree)
+        Assert.False(AudioGateway.RouteAudioToHandsfree)
         RingRoutes(False)
     End Sub
 
