@@ -20,7 +20,7 @@ Public Class IDTrans
     Dim enable As Integer
     Dim disable As Integer
 
-#Region " Global Vars "
+#Region " Incoming Call "
     Public Sub CheckCallStatus(ByVal Sender As Object, ByVal Args As ChangeEventArgs) Handles IncomingCall.Changed
         ' Errors skip their line, so a failed routing call does not end the loop.
         On Error Resume Next
@@ -36,16 +36,16 @@ Public Class IDTrans
     End Sub
 #End Region
 
-#Region " System Tray Icon "
+#Region " Hide and Exit "
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' Hiding keeps the IncomingCall handler alive; Exit ends Application.Run.
         Me.Hide()
     End Sub
-#End Region
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Me.Close()
     End Sub
+#End Region
 
 #Region " Set Enable and Disable "
     Private Sub CheckBox1_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckStateChanged
@@ -58,7 +58,6 @@ Public Class IDTrans
             enable = 0
         End If
     End Sub
-#End Region
 
     Private Sub CheckBox2_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckStateChanged
         If CheckBox2.Checked Then
@@ -67,5 +66,6 @@ Public Class IDTrans
             enable = 0
         End If
     End Sub
+#End Region
 
 End Class
